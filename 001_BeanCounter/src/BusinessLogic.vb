@@ -8,12 +8,11 @@ Public Class BusinessLogic
 
         Dim connectionString As String = ""
         ' Only when the configured string is exactly this relative default is the database looked
-        ' for next to the program. For example, "C:\Budget\DownloadTransactions.exe" gives
-        ' "C:\Budget\BeanCounter.mdb".
+        ' for next to the program. For example, "C:\Budget\DownloadTransactions.exe" or
+        ' "C:\Budget\BeanCounter.exe" gives "C:\Budget\BeanCounter.mdb".
         If ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=BeanCounter.mdb;" Then
-            ' Replace is case-sensitive, so both spellings of the program name are stripped.
-            FilePath = FilePath.Replace("\DownloadTransactions.EXE", "")
-            FilePath = FilePath.Replace("\DownloadTransactions.exe", "")
+            ' The program's folder, whichever program passed its path.
+            FilePath = System.IO.Path.GetDirectoryName(FilePath)
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
             connectionString += FilePath & "\BeanCounter.mdb;"
         Else
@@ -48,8 +47,7 @@ Public Class BusinessLogic
     Public Shared Function IntegerFieldData(ByVal FieldName As String, ByVal CommandString As String, ByVal FilePath As String) As Integer
         Dim connectionString As String = ""
         If ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=BeanCounter.mdb;" Then
-            FilePath = FilePath.Replace("\DownloadTransactions.EXE", "")
-            FilePath = FilePath.Replace("\DownloadTransactions.exe", "")
+            FilePath = System.IO.Path.GetDirectoryName(FilePath)
             connectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
             connectionString += FilePath & "\BeanCounter.mdb;"
         Else

@@ -26,6 +26,10 @@ Public Class frmMain
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' Mono's read-only DataGrid throws when it takes the focus while its table is empty, so
+        ' the account grids stay out of the tab order and the window opens on an empty database.
+        dgCashAccounts.TabStop = False
+        dgCreditAccounts.TabStop = False
 
     End Sub
 

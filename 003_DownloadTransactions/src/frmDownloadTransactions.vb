@@ -35,10 +35,7 @@ Public Class frmDownloadTransactions
         ' used unchanged.
         If ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=BeanCounter.mdb;" Then
             Dim BeanCounterLocation As String
-            BeanCounterLocation = Application.ExecutablePath
-            ' Both casings are stripped because String.Replace is case-sensitive.
-            BeanCounterLocation = BeanCounterLocation.Replace("\DownloadTransactions.EXE", "")
-            BeanCounterLocation = BeanCounterLocation.Replace("\DownloadTransactions.exe", "")
+            BeanCounterLocation = Path.GetDirectoryName(Application.ExecutablePath)
 
             Me.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
             Me.ConnectionString &= BeanCounterLocation & "\BeanCounter.mdb;"
