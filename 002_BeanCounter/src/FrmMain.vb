@@ -401,7 +401,7 @@ Public Class frmMain
         End If
 
         If lblTotalCredit.Text <> "" Then
-            TotalCash = TotalCash + lblTotalCredit.Text
+            TotalCash = TotalCash + CDec(lblTotalCredit.Text)
         End If
 
 
