@@ -738,6 +738,7 @@ Public Class frmDownloadTransactions
     End Function
 
     Private Sub frmDownloadTransactions_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        tmrProgressBar.Enabled = True
         bgwLoadWebFile.RunWorkerAsync()
     End Sub
 

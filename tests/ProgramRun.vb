@@ -1,0 +1,68 @@
+Imports System.Diagnostics
+
+''' <summary>
+''' Starts DownloadTransactions.exe on a statement file, the way the .qfx file type opens it,
+''' installed with the BL library in the test's folder beside its database, and drives its
+''' windows under Xvfb with xdotool as a user would.
+''' </summary>
+Friend Class ProgramRun
+    Implements IDisposable
+
+    Private ReadOnly Program As Process
+
+    Public Sub New(ByVal Folder As String, ByVal Statement As String)
+        For Each FileName As String In {"DownloadTransactions.exe", "DownloadTransactions.exe.config", "BeanCounter.BL.dll"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, FileName), Path.Combine(Folder, FileName), True)
+        Next
+        File.WriteAllText(Path.Combine(Folder, "statement.qfx"), Statement)
+        Dim Start As New ProcessStartInfo("mono", "DownloadTransactions.exe statement.qfx")
+        Start.WorkingDirectory = Folder
+        Start.UseShellExecute = False
+        Program = Process.Start(Start)
+    End Sub
+
+    Public Shared Function Xdotool(ByVal Arguments As String) As String
+        Dim Start As New ProcessStartInfo("xdotool", Arguments)
+        Start.UseShellExecute = False
+        Start.RedirectStandardOutput = True
+        Using Tool As Process = Process.Start(Start)
+            Dim Output As String = Tool.StandardOutput.ReadToEnd
+            Tool.WaitForExit()
+            Return Output.Trim
+        End Using
+    End Function
+
+    ''' <summary>Waits for a window whose name starts with Name (Mono names every control's window by its text).</summary>
+    Public Function WaitForWindow(ByVal Name As String, Optional ByVal Except As String = "") As String
+        Dim Deadline As Date = Now.AddSeconds(60)
+        Do
+            Dim Found As String = Xdotool("search --name ""^" & Name & """").Split(CChar(vbLf)).FirstOrDefault(Function(Window) Window <> "" AndAlso Window <> Except)
+            If Found IsNot Nothing Then Return Found
+            Assert.False(Program.HasExited, "DownloadTransactions.exe ended")
+            Threading.Thread.Sleep(200)
+        Loop Until Now > Deadline
+        Throw New TimeoutException(Name)
+    End Function
+
+    Public Sub Answer(ByVal Title As String, ByVal Text As String)
+        Dim Window As String = WaitForWindow(Title)
+        Xdotool("windowfocus --sync " & Window)
+        Xdotool("type --delay 20 """ & Text & """")
+        Xdotool("key Return")
+    End Sub
+
+    ''' <summary>Clicks at a point relative to a control's window; what is typed next goes to the control under it.</summary>
+    Public Function Click(ByVal Name As String, ByVal X As Integer, ByVal Y As Integer, Optional ByVal Except As String = "") As String
+        Dim Window As String = WaitForWindow(Name, Except)
+        Xdotool(String.Format("mousemove --window {0} {1} {2} click 1", Window, X, Y))
+        Threading.Thread.Sleep(300)
+        Return Window
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Program.HasExited Then Program.Kill()
+        Program.WaitForExit()
+        Xdotool("mousemove 0 0")
+    End Sub
+
+End Class
