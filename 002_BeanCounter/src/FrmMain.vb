@@ -144,6 +144,20 @@ Public Class frmMain
 
     End Sub
 
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+
+        LayoutMdi(MdiLayout.TileHorizontal)
+
+    End Sub
+
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+
+        If ActiveMdiChild IsNot Nothing Then
+            ActiveMdiChild.Close()
+        End If
+
+    End Sub
+
 #End Region
 
     'Create New Account
@@ -194,6 +208,23 @@ Public Class frmMain
             frmSelectBank.MdiParent = Me
             frmSelectBank.Show()
         End If
+
+    End Sub
+
+    Private Sub MnuReports_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuReports.Click
+
+        Dim frmReports As New FrmReports
+        frmReports.MdiParent = Me
+        frmReports.Show()
+
+    End Sub
+
+    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
+
+        LoadGrids()
+
+        'Total accounts
+        TotalAccounts()
 
     End Sub
 
@@ -321,7 +352,6 @@ Public Class frmMain
                         "WHERE (cType = 'CHECKING') OR (cType = 'SAVINGS') ORDER BY cBankID"
 
                 Using Adapter As New OleDbDataAdapter(cSql, dbConnection)
-                    dgCashAccounts.DataSource = DsCashAccounts
 
                     'Tell the DataAdapter to go get me the data
                     'Call this method to load the data into the holder object
@@ -341,7 +371,6 @@ Public Class frmMain
                 "WHERE (cType = 'CREDIT') ORDER BY cBankID"
 
                 Using Adapter As New OleDbDataAdapter(cSql, dbConnection)
-                    dgCreditAccounts.DataSource = DsCreditAccounts
                     Adapter.Fill(DsCreditAccounts, "tblAccounts")
 
                     'Set properties on the datagrid so our new data display

@@ -149,7 +149,7 @@ Public Class frmLocalMerchants
     Private Sub cboCategory_Click(ByVal sender As Object, _
       ByVal e As System.EventArgs) Handles cboCategory.Click
         Dim index As Integer = dgMerchantsName.CurrentRowIndex
-        If Not String.IsNullOrEmpty(dgMerchantsName.Item(index, 1)) Then
+        If Not String.IsNullOrEmpty(dgMerchantsName.Item(index, 1).ToString) Then
             Me.cboCategory.Text = dgMerchantsName.Item(index, 1)
         End If
     End Sub
@@ -176,6 +176,9 @@ Public Class frmLocalMerchants
     Private Sub cboCategory_SelectionChangeCommitted(ByVal sender As Object, _
       ByVal e As System.EventArgs) Handles cboCategory.SelectionChangeCommitted
         Me.UpdateItem = True
+        ' Mono raises SelectedValueChanged before this event, so the save is also asked for once
+        ' the pick is done; it runs only while UpdateItem is still set.
+        BeginInvoke(New EventHandler(AddressOf cboCategory_SelectedValueChanged), cboCategory, EventArgs.Empty)
     End Sub
 
 End Class

@@ -50,6 +50,9 @@ Partial Public Class frmNationalMerchants
 
     Private Sub cboCategory_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboCategory.SelectionChangeCommitted
         UpdateItem = True ''User has selected an item so set to true            
+        ' Mono raises SelectedValueChanged before this event, so the save is also asked for once
+        ' the pick is done; it runs only while UpdateItem is still set.
+        BeginInvoke(New EventHandler(AddressOf cboCategory_SelectedValueChanged), cboCategory, EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -59,7 +62,7 @@ Partial Public Class frmNationalMerchants
     Private Sub dgKeyword_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgKeyword.CurrentCellChanged
         Dim cellSelection As Integer = dgKeyword.CurrentCell.ColumnNumber
         Dim rowSelection As Integer = dgKeyword.CurrentCell.RowNumber
-        If Not String.IsNullOrEmpty(dgKeyword.Item(rowSelection, 1)) Then
+        If Not String.IsNullOrEmpty(dgKeyword.Item(rowSelection, 1).ToString) Then
             cboCategory.Text = dgKeyword.Item(rowSelection, 1) ''Only allow if the category cell has a value
         Else
             cboCategory.Text = "" 'If no item, clear box
