@@ -31,7 +31,7 @@ Public Class DownloadTests
             Item("CREDIT", "20261212", "1500.00", "K3", "PAYROLL", "pay"))
 
         For Run As Integer = 1 To 2
-            Using Download As New ProgramRun(Folder, File)
+            Using Download As ProgramRun = ProgramRun.Download(Folder, File)
                 Download.WaitForWindow("Completed!$")
             End Using
             Assert.Equal(3, Count("tblRegister WHERE cBankID = 1 AND cAccepted = 'No'"))
@@ -51,7 +51,7 @@ Public Class DownloadTests
             Item("DEBIT", "20261210", "-45.10", "U1", "DEBIT PURCHASE", "Download from usbank.com. CORNER STORE"), _
             Item("CHECK", "20261211", "-100.00", "U2", "CHECK", "Download from usbank.com. 1001"))
 
-        Using Download As New ProgramRun(Folder, File)
+        Using Download As ProgramRun = ProgramRun.Download(Folder, File)
             Download.Answer("Create Account$", "everyday")
             Download.WaitForWindow("Completed!$")
         End Using
@@ -66,7 +66,7 @@ Public Class DownloadTests
         Dim File As String = Statement("Big Bank", "4111", _
             Item("DEBIT", "20261210", "-30.00", "B1", "pos 4411", "pos corner store"))
 
-        Using Download As New ProgramRun(Folder, File)
+        Using Download As ProgramRun = ProgramRun.Download(Folder, File)
             Download.Answer("Create Account$", "card")
             Download.WaitForWindow("FormatTransactions$")
             Dim DialogOk As String = Download.Click("OK$", 10, 10)

@@ -20,8 +20,12 @@ Public Class MerchantTests
         Return ReadNumber("n", "SELECT COUNT(*) AS n FROM " & Where)
     End Function
 
+    Private Shared Sub ClickGrid(ByVal Grid As DataGrid)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
+    End Sub
+
     <Fact>
-    Public Sub NationalKeywordTakesThePickedCategory()
+    Public Sub NationalKeywordsSaveOnPickAndClick()
         NewDatabase()
         RunSql("INSERT INTO tblNationalMerchants (cKeyword, cCategoryID) VALUES ('SHELL', 2)", _
                "INSERT INTO tblNationalMerchants (cKeyword, cCategoryID) VALUES ('AMAZON', 6)")
@@ -32,7 +36,50 @@ Public Class MerchantTests
             National.dgKeyword.CurrentCell = New DataGridCell(1, 1)
             Pick(National, "Groceries")
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL' AND cCategoryID = 5"))
+
+            National.dgKeyword.Item(1, 0) = "SHELL O'HARE"
+            ClickGrid(National.dgKeyword)
+            Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL O''HARE' AND cCategoryID = 5"))
             Assert.Equal(2, Count("tblNationalMerchants"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewRowsAreInsertedWithThePickedCategory()
+        NewDatabase()
+        RunSql("INSERT INTO tblNationalMerchants (cKeyword, cCategoryID) VALUES ('SHELL', 2)", _
+               "INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('JOE''S DINER', 3)")
+        Using National As New frmNationalMerchants
+            National.Show()
+            Rows(National.dgKeyword).Rows.Add("", "COSTCO")
+            National.dgKeyword.CurrentCell = New DataGridCell(1, 1)
+            Pick(National, "Household")
+            Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'COSTCO' AND cCategoryID = 6"))
+            Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL' AND cCategoryID = 2"))
+        End Using
+        Using Local As New frmLocalMerchants
+            Local.Show()
+            Rows(Local.dgMerchantsName).Rows.Add("MOM'S CAFE")
+            Local.dgMerchantsName.CurrentCell = New DataGridCell(1, 1)
+            Pick(Local, "Food: Eating Out")
+            Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'MOM''S CAFE' AND cCategoryID = 3"))
+            Assert.Equal(2, Count("tblLocalMerchants"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LocalMerchantTakesThePickedCategory()
+        NewDatabase()
+        RunSql("INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('JOE''S DINER', 3)", _
+               "INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('CORNER STORE', 5)")
+        Using Local As New frmLocalMerchants
+            Local.Show()
+            Assert.Equal("CORNER STORE", Local.dgMerchantsName.Item(0, 0))
+            Assert.Equal("Food: Eating Out", Local.dgMerchantsName.Item(1, 1))
+            Local.dgMerchantsName.CurrentCell = New DataGridCell(1, 1)
+            Pick(Local, "Utilities")
+            Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'JOE''S DINER' AND cCategoryID = 8"))
+            Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'CORNER STORE' AND cCategoryID = 5"))
         End Using
     End Sub
 
