@@ -18,30 +18,51 @@ Public Class DownloadTests
         Return ReadNumber("n", "SELECT COUNT(*) AS n FROM " & Where)
     End Function
 
-    <Fact>
-    Public Sub ImportsAKnownAccountOnceWithItsCategories()
+    Private Shared Function KnownAccount() As String
         Dim Folder As String = NewDatabase()
         RunSql("INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cType, cBankFID, cAccountNumber, cReverseMe) VALUES ('Checking', 10, 'CHECKING', '1402', '99887766', 'No')", _
-               "INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cType, cBankFID, cAccountNumber) VALUES ('Other', 10, 'SAVINGS', '1402', '555')", _
-               "INSERT INTO tblNationalMerchants (cKeyword, cCategoryID) VALUES ('SHELL', 2)", _
-               "INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('JOE''S DINER', 3)")
+               "INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cType, cBankFID, cAccountNumber) VALUES ('Other', 10, 'SAVINGS', '1402', '555')")
+        Return Folder
+    End Function
+
+    <Fact>
+    Public Sub ImportsAKnownAccountOnce()
+        Dim Folder As String = KnownAccount()
         Dim File As String = Statement("Credit Union", "99887766", _
             Item("DEBIT", "20261210", "-45.10", "K1", "SHELL OIL 123", "fuel"), _
-            Item("DEBIT", "20261211", "-9.40", "K2", "JOE'S DINER", "lunch"), _
             Item("CREDIT", "20261212", "1500.00", "K3", "PAYROLL", "pay"))
 
         For Run As Integer = 1 To 2
             Using Download As ProgramRun = ProgramRun.Download(Folder, File)
                 Download.WaitForWindow("Completed!$")
             End Using
-            Assert.Equal(3, Count("tblRegister WHERE cBankID = 1 AND cAccepted = 'No'"))
-            Assert.Equal(3, Count("tblTransactions"))
+            Assert.Equal(2, Count("tblRegister WHERE cBankID = 1 AND cAccepted = 'No'"))
+            Assert.Equal(2, Count("tblTransactions"))
         Next
         Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 2345.67 AND cAccountName = 'Checking'"))
         Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 10 AND cAccountName = 'Other'"))
-        Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K1' AND cMerchant = 'SHELL OIL 123' AND cMemo = 'fuel' AND cAmount = -45.1 AND cTransactionType = 'DEBIT' AND cCategoryID = 2"))
+        Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K1' AND cMerchant = 'SHELL OIL 123' AND cMemo = 'fuel' AND cAmount = -45.1 AND cTransactionType = 'DEBIT' AND cDate = '2026-12-10 00:00:00' AND cCategoryID = 1"))
+        Assert.Equal(1, Count("tblTransactions WHERE cAmount = 1500 AND cMemo = 'pay' AND cCategoryID = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportedTransactionsGetTheirCategories()
+        Dim Folder As String = KnownAccount()
+        RunSql("INSERT INTO tblNationalMerchants (cKeyword, cCategoryID) VALUES ('SHELL', 2)", _
+               "INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('JOE''S DINER', 3)")
+        Dim File As String = Statement("Credit Union", "99887766", _
+            Item("DEBIT", "20261210", "-45.10", "K1", "SHELL OIL 123", "fuel"), _
+            Item("DEBIT", "20261211", "-9.40", "K2", "JOE'S DINER", "lunch"), _
+            Item("DEBIT", "20261211", "-4.00", "K3", "SHELL 9", "snack"), _
+            Item("CREDIT", "20261212", "1500.00", "K4", "PAYROLL", "pay"))
+
+        Using Download As ProgramRun = ProgramRun.Download(Folder, File)
+            Download.WaitForWindow("Completed!$")
+        End Using
+        Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K1' AND cCategoryID = 2"))
         Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K2' AND cCategoryID = 4"))
-        Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K3' AND cCategoryID = 1 AND cDate = '2026-12-12 00:00:00'"))
+        Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K3' AND cCategoryID = 1"))
+        Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K4' AND cCategoryID = 1"))
     End Sub
 
     <Fact>

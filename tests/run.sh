@@ -4,4 +4,10 @@ set -eu
 cd "$(dirname "$0")/.."
 dotnet build BeanCounter.slnx -nologo -v quiet
 cd tests/bin
-MONO_REGISTRY_PATH=$(mktemp -d) LANG=en_US.UTF-8 MONO_IOMAP=all xvfb-run -a mono xunit.console.exe Tests.dll -noappdomain
+log=$(mktemp)
+status=0
+MONO_REGISTRY_PATH=$(mktemp -d) LANG=en_US.UTF-8 MONO_IOMAP=all \
+  xvfb-run -a mono xunit.console.exe Tests.dll -noappdomain | tee "$log" || status=$?
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/xunit: \1 \2 \3 \4/p' "$log" |
+  awk '{ print "xunit: " ($2 - $3 - $4 - $5) " passed, " ($3 + $4) " failed, " $5 " skipped" }'
+exit $status
