@@ -15,10 +15,6 @@ Public Class AccountTests
         Return Window
     End Function
 
-    Private Shared Function Count(ByVal Where As String) As Integer
-        Return ReadNumber("n", "SELECT COUNT(*) AS n FROM tblAccounts WHERE " & Where)
-    End Function
-
     <Fact>
     Public Sub MovesThroughSavesAndDeletesAccounts()
         Using Window As FormAccounts = Accounts()
@@ -28,7 +24,7 @@ Public Class AccountTests
             Window.TxtWebAddress.Text = "fund's.example"
             Window.txtRemoveText.Text = "POS "
             Window.btnSave.PerformClick()
-            Assert.Equal(1, Count("cAccountName = 'Kid''s Fund' AND cWebAddress = 'fund''s.example' AND cRemoveText = 'POS ' AND cType = 'Savings'"))
+            Assert.Equal(1, Count("tblAccounts WHERE cAccountName = 'Kid''s Fund' AND cWebAddress = 'fund''s.example' AND cRemoveText = 'POS ' AND cType = 'Savings'"))
 
             Window.btnLast.PerformClick()
             Assert.Equal("Visa", Window.txtAccountName.Text)
@@ -37,8 +33,8 @@ Public Class AccountTests
                 Window.btnDelete.PerformClick()
                 Assert.True(Answer.Wait(60000))
             End Using
-            Assert.Equal(0, Count("cAccountName = 'Visa'"))
-            Assert.Equal(2, Count("1 = 1"))
+            Assert.Equal(0, Count("tblAccounts WHERE cAccountName = 'Visa'"))
+            Assert.Equal(2, Count("tblAccounts WHERE 1 = 1"))
             Assert.Equal("Checking", Window.txtAccountName.Text)
         End Using
     End Sub

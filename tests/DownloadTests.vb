@@ -14,10 +14,6 @@ Public Class DownloadTests
         Return "<STMTTRN><TRNTYPE>" & TransactionType & "<DTPOSTED>" & Posted & "<TRNAMT>" & Amount & "<FITID>" & Id & "<NAME>" & Name & "<MEMO>" & Memo & "</STMTTRN>" & vbCrLf
     End Function
 
-    Private Shared Function Count(ByVal Where As String) As Integer
-        Return ReadNumber("n", "SELECT COUNT(*) AS n FROM " & Where)
-    End Function
-
     Private Shared Function KnownAccount() As String
         Dim Folder As String = NewDatabase()
         RunSql("INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cType, cBankFID, cAccountNumber, cReverseMe) VALUES ('Checking', 10, 'CHECKING', '1402', '99887766', 'No')", _

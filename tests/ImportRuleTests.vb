@@ -31,8 +31,8 @@ Public Class ImportRuleTests
             Dim Later As Dictionary(Of String, String) = Transaction("SHOP", "-5.00")
             Later("Date") = New Date(2026, 12, 4).ToString
             Assert.True(Download.RecordDoesNotExist(Later))
-            Assert.Equal(1, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblRegister"))
-            Assert.Equal(1, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblTransactions WHERE cTransactionID = 1 AND cAmount = -5"))
+            Assert.Equal(1, Count("tblRegister"))
+            Assert.Equal(1, Count("tblTransactions WHERE cTransactionID = 1 AND cAmount = -5"))
         End Using
     End Sub
 
@@ -43,11 +43,11 @@ Public Class ImportRuleTests
                    "INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cBankFID, cAccountNumber) VALUES ('B', 1, '9', '200')", _
                    "INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cBankFID, cAccountNumber) VALUES ('C', 1, '8', '100')")
             Download.UpdateBalance("<BALAMT>55.25<DTASOF>", New Dictionary(Of String, String) From {{"AccountNumber", "200"}, {"BankFID", "9"}})
-            Assert.Equal(1, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblAccounts WHERE cOnlineBalance = 55.25 AND cAccountName = 'B'"))
-            Assert.Equal(2, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblAccounts WHERE cOnlineBalance = 1"))
+            Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 55.25 AND cAccountName = 'B'"))
+            Assert.Equal(2, Count("tblAccounts WHERE cOnlineBalance = 1"))
             Download.UpdateBalance("<BALAMT>7<DTASOF>", New Dictionary(Of String, String) From {{"AccountNumber", ""}, {"BankFID", "9"}})
-            Assert.Equal(2, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblAccounts WHERE cOnlineBalance = 7"))
-            Assert.Equal(1, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblAccounts WHERE cOnlineBalance = 1 AND cAccountName = 'C'"))
+            Assert.Equal(2, Count("tblAccounts WHERE cOnlineBalance = 7"))
+            Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 1 AND cAccountName = 'C'"))
         End Using
     End Sub
 

@@ -130,7 +130,7 @@ Public Class MainMenuTests
                 Download.WaitForWindow("Completed!$")
             End Using
             UseConnectionString("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Chosen & ";")
-            Assert.Equal(1, ReadNumber("n", "SELECT COUNT(*) AS n FROM tblRegister WHERE cTransactionID = 'Q1' AND cBankID = 1"))
+            Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'Q1' AND cBankID = 1"))
         Finally
             For Index As Integer = 0 To Configs.Length - 1
                 If Saved(Index) Is Nothing Then

@@ -16,10 +16,6 @@ Public Class MerchantTests
         Application.DoEvents()
     End Sub
 
-    Private Shared Function Count(ByVal Where As String) As Integer
-        Return ReadNumber("n", "SELECT COUNT(*) AS n FROM " & Where)
-    End Function
-
     Private Shared Sub ClickGrid(ByVal Grid As DataGrid)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
     End Sub

@@ -32,8 +32,9 @@ Friend Module TestSupport
         Next
     End Sub
 
-    Friend Function ReadNumber(ByVal Field As String, ByVal Query As String) As Integer
-        Return BeanCounter.BusinessLogic.IntegerFieldData(Field, Query, Application.ExecutablePath)
+    ' Counts the rows of "table WHERE ..." through the BL library.
+    Friend Function Count(ByVal Where As String) As Integer
+        Return BeanCounter.BusinessLogic.IntegerFieldData("n", "SELECT COUNT(*) AS n FROM " & Where, Application.ExecutablePath)
     End Function
 
     Friend Sub RecordTrialStart(ByVal Folder As String, ByVal StartDate As Date)
