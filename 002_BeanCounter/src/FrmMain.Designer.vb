@@ -481,7 +481,7 @@ Partial Class frmMain
         '
         Me.Label1.Location = New System.Drawing.Point(10, 54)
         Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(96, 13)
+        Me.Label1.Size = New System.Drawing.Size(96, 16)
         Me.Label1.TabIndex = 1
         Me.Label1.Text = "Total In Red:"
         '
@@ -492,7 +492,7 @@ Partial Class frmMain
         Me.lblNetworth.Location = New System.Drawing.Point(125, 85)
         Me.lblNetworth.Name = "lblNetworth"
         Me.lblNetworth.RightToLeft = System.Windows.Forms.RightToLeft.Yes
-        Me.lblNetworth.Size = New System.Drawing.Size(72, 15)
+        Me.lblNetworth.Size = New System.Drawing.Size(72, 18)
         Me.lblNetworth.TabIndex = 1
         Me.lblNetworth.Text = "$1,000,000"
         Me.lblNetworth.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
