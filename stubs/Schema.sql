@@ -2,6 +2,7 @@
 -- DownloadTransactions.exe read and write. The OLE DB stand-in (OleDb.vb) makes a database file
 -- that does not exist yet with it, in place of the empty BeanCounter.mdb that ships with them.
 -- Text compares and sorts without regard to case, as in Access.
+-- Amounts are REAL, so that their SUM keeps its cents as Jet's sum of a money column does.
 CREATE TABLE tblAccounts (
     cBankID INTEGER PRIMARY KEY AUTOINCREMENT,
     cAccountName TEXT COLLATE NOCASE,
@@ -21,7 +22,7 @@ CREATE TABLE tblRegister (
     cTransactionID TEXT COLLATE NOCASE,
     cMerchant TEXT COLLATE NOCASE,
     cDate DATETIME,
-    cAmount NUMERIC,
+    cAmount REAL,
     cMemo TEXT COLLATE NOCASE,
     cBankID INTEGER,
     cTransactionType TEXT COLLATE NOCASE,
@@ -32,7 +33,7 @@ CREATE TABLE tblRegister (
 CREATE TABLE tblTransactions (
     cTransactionID INTEGER,
     cCategoryID INTEGER,
-    cAmount NUMERIC,
+    cAmount REAL,
     cMemo TEXT COLLATE NOCASE,
     cCheckNumber NUMERIC
 );

@@ -6,12 +6,13 @@ Public Class WindowsTests
         Return "'" & Value.ToString("yyyy-MM-dd HH:mm:ss") & "'"
     End Function
 
+    ' The first category listed sums to whole dollars, and a later one has cents.
     Private Shared Sub AddSpending()
         Dim ThisMonth As New Date(Today.Year, Today.Month, 1)
         RunSql("INSERT INTO tblAccounts (cAccountName, cType) VALUES ('Checking', 'CHECKING')", _
                "INSERT INTO tblAccounts (cAccountName, cType) VALUES ('Visa', 'CREDIT')", _
-               "INSERT INTO tblRegister (cAccepted, cMerchant, cDate, cAmount, cMemo, cBankID, cCategoryID) VALUES ('No', 'GAS STOP', " & SqlDate(ThisMonth.AddDays(1)) & ", -20.25, 'pump 4', 1, 2)", _
-               "INSERT INTO tblRegister (cAccepted, cMerchant, cDate, cAmount, cMemo, cBankID, cCategoryID) VALUES ('Yes', 'DINER', " & SqlDate(ThisMonth) & ", -8, '', 1, 3)", _
+               "INSERT INTO tblRegister (cAccepted, cMerchant, cDate, cAmount, cMemo, cBankID, cCategoryID) VALUES ('No', 'GAS STOP', " & SqlDate(ThisMonth.AddDays(1)) & ", -20, 'pump 4', 1, 2)", _
+               "INSERT INTO tblRegister (cAccepted, cMerchant, cDate, cAmount, cMemo, cBankID, cCategoryID) VALUES ('Yes', 'DINER', " & SqlDate(ThisMonth) & ", -8.49, '', 1, 3)", _
                "INSERT INTO tblRegister (cAccepted, cMerchant, cDate, cAmount, cMemo, cBankID, cCategoryID) VALUES ('No', 'OLD GAS', " & SqlDate(ThisMonth.AddDays(-3)) & ", -30, '', 1, 2)", _
                "INSERT INTO tblRegister (cAccepted, cMerchant, cDate, cAmount, cMemo, cBankID, cCategoryID) VALUES ('No', 'CARD GAS', " & SqlDate(ThisMonth.AddDays(2)) & ", -10, '', 2, 2)")
     End Sub
@@ -30,7 +31,7 @@ Public Class WindowsTests
             Assert.Equal("Checking", Register.Text)
             Assert.Equal({"OLD GAS", "DINER", "GAS STOP"}, Table.Rows.Cast(Of DataRow).Select(Function(Row) Row("cMerchant").ToString))
             Assert.Equal("Auto: Fuel", Register.dgRegister.Item(2, 4))
-            Assert.Equal(-20.25D, CDec(Register.dgRegister.Item(2, 3)))
+            Assert.Equal(-8.49D, CDec(Register.dgRegister.Item(1, 3)))
             Assert.Equal("pump 4", Register.dgRegister.Item(2, 2))
             Assert.Equal("Yes", Register.dgRegister.Item(1, 5))
         End Using
@@ -44,8 +45,8 @@ Public Class WindowsTests
             Budget.Show()
             Dim Sums As Dictionary(Of String, Decimal) = Totals(Rows(Budget.dgBudget))
             Assert.Equal(2, Sums.Count)
-            Assert.Equal(-30.25D, Sums("Auto: Fuel"))
-            Assert.Equal(-8D, Sums("Food: Eating Out"))
+            Assert.Equal(-30D, Sums("Auto: Fuel"))
+            Assert.Equal(-8.49D, Sums("Food: Eating Out"))
         End Using
     End Sub
 
@@ -56,8 +57,8 @@ Public Class WindowsTests
         Using Reports As New FrmReports
             Reports.Show()
             Dim Sums As Dictionary(Of String, Decimal) = Totals(Rows(Reports.dgReport))
-            Assert.Equal(-60.25D, Sums("Auto: Fuel"))
-            Assert.Equal(-8D, Sums("Food: Eating Out"))
+            Assert.Equal(-60D, Sums("Auto: Fuel"))
+            Assert.Equal(-8.49D, Sums("Food: Eating Out"))
         End Using
     End Sub
 
