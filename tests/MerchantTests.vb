@@ -64,7 +64,7 @@ Public Class MerchantTests
     End Sub
 
     <Fact>
-    Public Sub LocalMerchantTakesThePickedCategory()
+    Public Sub LocalMerchantTakesThePickedCategoryAndKeepsItsOwnOnAClick()
         NewDatabase()
         RunSql("INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('JOE''S DINER', 3)", _
                "INSERT INTO tblLocalMerchants (cMerchantName, cCategoryID) VALUES ('CORNER STORE', 5)")
@@ -76,6 +76,12 @@ Public Class MerchantTests
             Pick(Local, "Utilities")
             Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'JOE''S DINER' AND cCategoryID = 8"))
             Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'CORNER STORE' AND cCategoryID = 5"))
+
+            Local.dgMerchantsName.Item(0, 0) = "CORNER GROCER"
+            Local.dgMerchantsName.CurrentCell = New DataGridCell(0, 0)
+            ClickGrid(Local.dgMerchantsName)
+            Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'CORNER GROCER' AND cCategoryID = 5"))
+            Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'JOE''S DINER' AND cCategoryID = 8"))
         End Using
     End Sub
 

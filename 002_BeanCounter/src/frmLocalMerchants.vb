@@ -156,7 +156,9 @@ Public Class frmLocalMerchants
 
     Private Sub dgMerchantsName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgMerchantsName.Click
         Dim index As Integer = dgMerchantsName.CurrentRowIndex
-        ' Every click on the grid saves the current row, even if it has not changed.
+        ' Every click on the grid saves the current row, even if it has not changed, with the
+        ' category that the row shows.
+        cboCategory_Click(sender, e)
         SaveRowdata(index)
     End Sub
 
