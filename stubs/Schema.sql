@@ -2,7 +2,8 @@
 -- DownloadTransactions.exe read and write. The OLE DB stand-in (OleDb.vb) makes a database file
 -- that does not exist yet with it, in place of the empty BeanCounter.mdb that ships with them.
 -- Text compares and sorts without regard to case, as in Access.
--- Amounts are REAL, so that their SUM keeps its cents as Jet's sum of a money column does.
+-- The register's amounts (cAmount) are REAL, so that their SUM keeps its cents as Jet's sum of a
+-- money column does.
 CREATE TABLE tblAccounts (
     cBankID INTEGER PRIMARY KEY AUTOINCREMENT,
     cAccountName TEXT COLLATE NOCASE,
