@@ -94,13 +94,15 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Private ReadOnly Reader As SqliteDataReader
+        Private OnRow As Boolean
 
         Friend Sub New(ByVal DataReader As SqliteDataReader)
             Reader = DataReader
         End Sub
 
         Public Function Read() As Boolean
-            Return Reader.Read
+            OnRow = Reader.Read
+            Return OnRow
         End Function
 
         Public ReadOnly Property HasRows() As Boolean
@@ -109,9 +111,11 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        ' Column names are found without regard to case, as Access finds them.
+        ' Column names are found without regard to case, as Access finds them. As there, a column
+        ' cannot be read before the first row or after the last.
         Default Public ReadOnly Property Item(ByVal Name As String) As Object
             Get
+                If Not OnRow Then Throw New InvalidOperationException("No data exists for the row/column.")
                 For Ordinal As Integer = 0 To Reader.FieldCount - 1
                     If String.Equals(Reader.GetName(Ordinal), Name, StringComparison.OrdinalIgnoreCase) Then
                         Return Reader.GetValue(Ordinal)

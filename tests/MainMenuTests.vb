@@ -78,7 +78,7 @@ Public Class MainMenuTests
     Public Sub InternetAccountOpensTheBanksSiteUnlessCancelled()
         Using Main As frmMain = ShowMain(NewDatabase())
             WithAnswers(Sub() Main.mnuCreateInternetAccount.PerformClick(), Sub(User) User.Answer("Create Account$", "mybank.example"))
-            Assert.Equal("http://mybank.example", Site(Opened(Of FrmBankWebsite)(Main).Single))
+            Assert.Equal("https://mybank.example", Site(Opened(Of FrmBankWebsite)(Main).Single))
             WithAnswers(Sub() Main.mnuCreateInternetAccount.PerformClick(), Sub(User) User.Click("Cancel$", 5, 5))
             Assert.Single(Opened(Of FrmBankWebsite)(Main))
         End Using
@@ -94,7 +94,7 @@ Public Class MainMenuTests
             Handle(Main, "dgCreditAccounts_Click", EventArgs.Empty)
             Assert.Equal("Visa", Opened(Of FormRegister)(Main).Single.Text)
             Handle(Main, "tbbMain_ButtonClick", New ToolBarButtonClickEventArgs(Main.tbbDownload))
-            Assert.Equal("http://card.example", Site(Opened(Of FrmBankWebsite)(Main).Single))
+            Assert.Equal("https://card.example", Site(Opened(Of FrmBankWebsite)(Main).Single))
         End Using
     End Sub
 
@@ -148,7 +148,7 @@ Public Class MainMenuTests
             WithAnswers(Sub() Main.mnuAssoicateFiles.PerformClick(), Sub(User) User.Click("OK$", 5, 5))
         End Using
         Assert.Equal("BeanCounter", Registry.ClassesRoot.OpenSubKey(".qfx").GetValue(""))
-        Assert.Equal(Application.ExecutablePath & " ""%1"" ", Registry.ClassesRoot.OpenSubKey("BeanCounter\shell\open\command").GetValue(""))
+        Assert.Equal("""" & Application.ExecutablePath & """ ""%1"" ", Registry.ClassesRoot.OpenSubKey("BeanCounter\shell\open\command").GetValue(""))
     End Sub
 
     <Fact>

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports BeanCounter
 
 Public Class MainWindowTests
@@ -35,6 +36,26 @@ Public Class MainWindowTests
             Assert.Equal("$0.00", Main.lblTotalCash.Text)
             Assert.Equal("$0.00", Main.lblTotalCredit.Text)
             Assert.Equal("$0.00", Main.lblNetworth.Text)
+
+            ' A click on a grid with no accounts opens nothing.
+            GetType(Windows.Forms.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.dgCashAccounts, {EventArgs.Empty})
+            Assert.Empty(Main.MdiChildren)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpensWithTheErrorWhenTheDatabaseCannotBeRead()
+        Dim Folder As String = NewDatabase()
+        RecordTrialStart(Folder, Today)
+        UseConnectionString("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Folder, "gone", "BeanCounter.mdb") & ";")
+        Using Main As New frmMain, User As New ProgramRun
+            Dim Answers As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub()
+                                                                               Dim First As String = User.Click("OK$", 5, 5)
+                                                                               User.Click("OK$", 5, 5, First)
+                                                                           End Sub)
+            Main.Show()
+            Assert.True(Answers.Wait(60000))
+            Assert.True(Main.Visible)
         End Using
     End Sub
 

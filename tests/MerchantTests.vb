@@ -49,15 +49,27 @@ Public Class MerchantTests
             National.Show()
             Rows(National.dgKeyword).Rows.Add("", "COSTCO")
             National.dgKeyword.CurrentCell = New DataGridCell(1, 1)
+            ' A category name that no row has saves nothing.
+            CType(GetType(frmNationalMerchants).GetProperty("cboCategory", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(National, Nothing), ComboBox).Text = "Hobbies"
+            ClickGrid(National.dgKeyword)
+            Assert.Equal(1, Count("tblNationalMerchants"))
             Pick(National, "Household")
+            ClickGrid(National.dgKeyword)
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'COSTCO' AND cCategoryID = 6"))
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL' AND cCategoryID = 2"))
+            Assert.Equal(2, Count("tblNationalMerchants"))
         End Using
         Using Local As New frmLocalMerchants
             Local.Show()
+            Local.dgMerchantsName.CurrentCell = New DataGridCell(0, 1)
+            Pick(Local, "Utilities")
+            ' A new row is saved only once it has a category, then only updated.
             Rows(Local.dgMerchantsName).Rows.Add("MOM'S CAFE")
             Local.dgMerchantsName.CurrentCell = New DataGridCell(1, 1)
+            ClickGrid(Local.dgMerchantsName)
+            Assert.Equal(1, Count("tblLocalMerchants"))
             Pick(Local, "Food: Eating Out")
+            ClickGrid(Local.dgMerchantsName)
             Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'MOM''S CAFE' AND cCategoryID = 3"))
             Assert.Equal(2, Count("tblLocalMerchants"))
         End Using

@@ -18,8 +18,8 @@ Public Class BusinessLogic
         Else
             connectionString = ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString
         End If
-        ' Any failure while connecting or executing is caught and dropped, so callers get no
-        ' error.
+        ' A failure while connecting or executing is passed on, so the caller can tell the user
+        ' that nothing was stored.
         Try
             Using connector As New OleDbConnection(connectionString)
                 connector.Open()
@@ -28,6 +28,7 @@ Public Class BusinessLogic
                 End Using
             End Using
         Catch
+            Throw
         End Try
     End Sub
 

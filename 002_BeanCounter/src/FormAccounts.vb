@@ -8,6 +8,10 @@ Public Class FormAccounts
 
     Inherits System.Windows.Forms.Form
 
+    ' The nickname of the account on screen as it is stored, so Save and Delete find its row
+    ' even after the nickname box is edited.
+    Dim CurrentAccountName As String = ""
+
     ''' <summary>
     ''' Shows the alphabetically first account. It is used on load, by First and after a delete.
     ''' </summary>
@@ -27,6 +31,7 @@ Public Class FormAccounts
 
                         reader.Read()
                         txtAccountName.Text = reader("cAccountName").ToString
+                        CurrentAccountName = txtAccountName.Text
                         TxtWebAddress.Text = reader("cWebAddress").ToString
                         txtRemoveText.Text = reader("cRemoveText").ToString
                         txtBankName.Text = reader("cBankName").ToString
@@ -34,12 +39,13 @@ Public Class FormAccounts
                         ' show as "Yes", matching the "No"/"Yes" items in cboReverse.
                         cboReverse.Text = Mid(UCase(reader("cReverseMe").ToString), 1, 1) & Mid(LCase(reader("cReverseMe").ToString), 2)
                         ' A stored type of "checking" in any case is shown as "Cash". Saving
-                        ' writes cboType.Text back, so that row is then stored as "Cash".
+                        ' writes "Cash" back as "CHECKING", the type the main window lists.
                         If LCase(reader("cType").ToString) = "checking" Then
                             cboType.Text = "Cash"
                         Else
                             cboType.Text = Mid(UCase(reader("cType").ToString), 1, 1) & Mid(LCase(reader("cType").ToString), 2)
                         End If
+                        btnNext.Enabled = True
                     End If
                 End Using
             End Using
@@ -69,16 +75,16 @@ Public Class FormAccounts
 
                     If reader.HasRows Then
                         ' Scans from the top for the row whose nickname exactly equals the box
-                        ' text, case included. Navigation depends on that nickname being present
-                        ' in the table.
+                        ' text, case included. When no row has that nickname, nothing moves.
                         Do
                             'Find Current Account
-                            reader.Read()
+                            If Not reader.Read() Then Exit Sub
                         Loop Until (reader("cAccountName").ToString = txtAccountName.Text)
 
                         'Display next Account
                         If reader.Read Then
                             txtAccountName.Text = reader("cAccountName").ToString
+                            CurrentAccountName = txtAccountName.Text
                             TxtWebAddress.Text = reader("cWebAddress").ToString
                             txtRemoveText.Text = reader("cRemoveText").ToString
                             txtBankName.Text = reader("cBankName").ToString
@@ -90,8 +96,8 @@ Public Class FormAccounts
                             End If
                             btnPrevious.Enabled = True
                         Else
-                            ' Already on the last account by name, so Next is turned off. Only a
-                            ' successful Previous turns it back on.
+                            ' Already on the last account by name, so Next is turned off. A
+                            ' successful Previous, or First, turns it back on.
                             btnNext.Enabled = False
                         End If
                     End If
@@ -117,12 +123,13 @@ Public Class FormAccounts
                     If reader.HasRows Then
                         Do
                             'Find Current Account
-                            reader.Read()
+                            If Not reader.Read() Then Exit Sub
                         Loop Until (reader("cAccountName").ToString = txtAccountName.Text)
 
                         'Display previous Account
                         If reader.Read Then
                             txtAccountName.Text = reader("cAccountName").ToString
+                            CurrentAccountName = txtAccountName.Text
                             TxtWebAddress.Text = reader("cWebAddress").ToString
                             txtRemoveText.Text = reader("cRemoveText").ToString
                             txtBankName.Text = reader("cBankName").ToString
@@ -138,7 +145,7 @@ Public Class FormAccounts
                             btnNext.Enabled = True
                         Else
                             ' Already on the first account by name, so Previous is turned off
-                            ' until a successful Next.
+                            ' until a successful Next, or Last.
                             btnPrevious.Enabled = False
                         End If
                     End If
@@ -165,6 +172,7 @@ Public Class FormAccounts
                         reader.Read()
 
                         txtAccountName.Text = reader("cAccountName").ToString
+                        CurrentAccountName = txtAccountName.Text
                         TxtWebAddress.Text = reader("cWebAddress").ToString
                         txtRemoveText.Text = reader("cRemoveText").ToString
                         txtBankName.Text = reader("cBankName").ToString
@@ -174,6 +182,7 @@ Public Class FormAccounts
                         Else
                             cboType.Text = Mid(UCase(reader("cType").ToString), 1, 1) & Mid(LCase(reader("cType").ToString), 2)
                         End If
+                        btnPrevious.Enabled = True
 
                     End If
 
@@ -191,15 +200,21 @@ Public Class FormAccounts
         Dim strSQL As String
 
         ' Apostrophes are doubled so a nickname like "Kid's Fund" becomes 'Kid''s Fund' and stays
-        ' inside the SQL literal. The row is found by the nickname currently in the box. Bank name
+        ' inside the SQL literal. The row is found by the nickname it was shown with. Bank name
         ' is read-only on the form and is not written.
         strSQL = "UPDATE tblAccounts SET cAccountName = '" & Replace(txtAccountName.Text, "'", "''") & _
                 "', cWebAddress = '" & Replace(TxtWebAddress.Text, "'", "''") & _
                 "', cRemoveText = '" & Replace(txtRemoveText.Text, "'", "''") & _
-                "', cType = '" & Replace(cboType.Text, "'", "''") & _
-                "' WHERE cAccountName = '" & Replace(txtAccountName.Text, "'", "''") & "'"
+                "', cReverseMe = '" & Replace(cboReverse.Text, "'", "''") & _
+                "', cType = '" & Replace(If(cboType.Text = "Cash", "CHECKING", cboType.Text), "'", "''") & _
+                "' WHERE cAccountName = '" & Replace(CurrentAccountName, "'", "''") & "'"
 
-        Call BeanCounter.BusinessLogic.RunSqlCommand(strSQL, ExecutablePath)
+        Try
+            Call BeanCounter.BusinessLogic.RunSqlCommand(strSQL, ExecutablePath)
+            CurrentAccountName = txtAccountName.Text
+        Catch
+            MsgBox(Err.Description)
+        End Try
 
     End Sub
 
@@ -214,12 +229,17 @@ Public Class FormAccounts
             'When user confirms they want to proceed with deletion, the program deletes record and display first record of database
             Dim strSQL As String
 
-            ' Removes every row whose nickname equals the box text, so duplicate nicknames are all
+            ' Removes every row with the shown account's nickname, so duplicate nicknames are all
             ' deleted together.
             strSQL = "DELETE FROM tblAccounts " & _
-                        "WHERE cAccountName = '" & Replace(txtAccountName.Text, "'", "''") & "'"
+                        "WHERE cAccountName = '" & Replace(CurrentAccountName, "'", "''") & "'"
 
-            Call BeanCounter.BusinessLogic.RunSqlCommand(strSQL, ExecutablePath)
+            Try
+                Call BeanCounter.BusinessLogic.RunSqlCommand(strSQL, ExecutablePath)
+            Catch
+                MsgBox(Err.Description)
+                Exit Sub
+            End Try
 
             ' The shown account no longer exists, so the form jumps to the first account by name.
             ' If the table is now empty, the deleted account's values stay on screen.

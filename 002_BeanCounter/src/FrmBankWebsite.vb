@@ -6,7 +6,7 @@ Public Class FrmBankWebsite
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        WebSite = "http://" & _Website
+        WebSite = "https://" & _Website
     End Sub
 
     Private Sub FormBankWebsite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -100,6 +100,8 @@ Public Class frmMain
     Private Sub dgCashAccounts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgCashAccounts.Click
 
         Dim y As Integer = dgCashAccounts.CurrentCell.RowNumber
+        ' A grid with no accounts has no row to open.
+        If y >= BindingContext(dgCashAccounts.DataSource, dgCashAccounts.DataMember).Count Then Exit Sub
         ' By the SELECT order in LoadGrids, column 2 is cBankID and column 0 is cAccountName. The
         ' table style hides cBankID and cWebAddress at zero width, but they can still be read by
         ' index.
@@ -118,6 +120,7 @@ Public Class frmMain
     Private Sub dgCreditAccounts_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgCreditAccounts.Click
 
         Dim x As Integer = dgCreditAccounts.CurrentCell.RowNumber
+        If x >= BindingContext(dgCreditAccounts.DataSource, dgCreditAccounts.DataMember).Count Then Exit Sub
         AccountSelected = dgCreditAccounts.Item(dgCreditAccounts.CurrentRowIndex, 2)
         Dim creditRegister As New FormRegister(AccountSelected, dgCreditAccounts(x, 0))
         AccountType = "Credit"
@@ -291,12 +294,12 @@ Public Class frmMain
 
 
         ' The .qfx extension is mapped to the BeanCounter class, whose open command runs
-        ' DownloadTransactions.exe. The file path is passed in quotes, so a path with spaces
-        ' arrives as one argument.
+        ' DownloadTransactions.exe. The program and file paths are in quotes, so a path with spaces
+        ' stays one.
         My.Computer.Registry.ClassesRoot.CreateSubKey(".qfx").SetValue("", "BeanCounter", RegistryValueKind.String)
         ' The Replace only matches when the running file is named BeanCounter.exe. Under any other
         ' name, the command points back at this executable.
-        My.Computer.Registry.ClassesRoot.CreateSubKey("BeanCounter\shell\open\command").SetValue("", Application.ExecutablePath.Replace("BeanCounter.exe", "DownloadTransactions.exe") & " ""%1"" ", RegistryValueKind.String)
+        My.Computer.Registry.ClassesRoot.CreateSubKey("BeanCounter\shell\open\command").SetValue("", """" & Application.ExecutablePath.Replace("BeanCounter.exe", "DownloadTransactions.exe") & """ ""%1"" ", RegistryValueKind.String)
 
         MessageBox.Show("Completed!", "Created File Assoications", MessageBoxButtons.OK)
 
@@ -391,50 +394,57 @@ Public Class frmMain
     Sub TotalAccounts()
 
         Dim TotalCash As Decimal
-        Using dbConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString)
-            dbConnection.Open()
+        ' A database that cannot be read is reported, and the window still opens so that another
+        ' database can be chosen.
+        Try
+            Using dbConnection As New OleDbConnection(ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString)
+                dbConnection.Open()
 
-            'Get Cash Balance
-            Using Command As New OleDbCommand("SELECT SUM(cOnlineBalance) as cCashBalace from tblAccounts WHERE cType = 'CHECKING' or cType = 'SAVINGS'", dbConnection)
-                Using Reader As OleDbDataReader = Command.ExecuteReader
-                    ' SUM over no matching rows still returns one row holding null. The null test
-                    ' therefore decides the $0.00 fallback.
-                    If Reader.Read And Not IsDBNull(Reader("cCashBalace")) Then
-                        lblTotalCash.Text = Format(Reader("cCashBalace"), "c")
-                    Else
-                        lblTotalCash.Text = "$0.00"
-                    End If
+                'Get Cash Balance
+                Using Command As New OleDbCommand("SELECT SUM(cOnlineBalance) as cCashBalace from tblAccounts WHERE cType = 'CHECKING' or cType = 'SAVINGS'", dbConnection)
+                    Using Reader As OleDbDataReader = Command.ExecuteReader
+                        ' SUM over no matching rows still returns one row holding null. The null test
+                        ' therefore decides the $0.00 fallback.
+                        If Reader.Read And Not IsDBNull(Reader("cCashBalace")) Then
+                            lblTotalCash.Text = Format(Reader("cCashBalace"), "c")
+                        Else
+                            lblTotalCash.Text = "$0.00"
+                        End If
+                    End Using
+
                 End Using
+
+
+                'Get Credit Balance
+                Using Command As New OleDbCommand("SELECT sum(cOnlineBalance) as cCreditBalance from tblAccounts WHERE cType = 'CREDIT'", dbConnection)
+                    Using Reader As OleDbDataReader = Command.ExecuteReader
+                        If Reader.Read And Not IsDBNull(Reader("cCreditBalance")) Then
+                            lblTotalCredit.Text = Format(Reader("cCreditBalance"), "c")
+                        Else
+                            lblTotalCredit.Text = "$0.00"
+                        End If
+                    End Using
+                End Using
+
 
             End Using
 
+            ' Net worth is rebuilt by converting the label texts back to Decimal, so both labels must
+            ' hold text that converts. Example: $1,200.00 cash and $300.00 credit give $1500.00.
+            If lblTotalCash.Text <> "" Then
+                TotalCash = lblTotalCash.Text
+            End If
 
-            'Get Credit Balance
-            Using Command As New OleDbCommand("SELECT sum(cOnlineBalance) as cCreditBalance from tblAccounts WHERE cType = 'CREDIT'", dbConnection)
-                Using Reader As OleDbDataReader = Command.ExecuteReader
-                    If Reader.Read And Not IsDBNull(Reader("cCreditBalance")) Then
-                        lblTotalCredit.Text = Format(Reader("cCreditBalance"), "c")
-                    Else
-                        lblTotalCredit.Text = "$0.00"
-                    End If
-                End Using
-            End Using
+            If lblTotalCredit.Text <> "" Then
+                TotalCash = TotalCash + CDec(lblTotalCredit.Text)
+            End If
 
 
-        End Using
+            lblNetworth.Text = "$" & TotalCash.ToString
 
-        ' Net worth is rebuilt by converting the label texts back to Decimal, so both labels must
-        ' hold text that converts. Example: $1,200.00 cash and $300.00 credit give $1500.00.
-        If lblTotalCash.Text <> "" Then
-            TotalCash = lblTotalCash.Text
-        End If
-
-        If lblTotalCredit.Text <> "" Then
-            TotalCash = TotalCash + CDec(lblTotalCredit.Text)
-        End If
-
-
-        lblNetworth.Text = "$" & TotalCash.ToString
+        Catch
+            MessageBox.Show(Err.Description)
+        End Try
 
     End Sub
 

@@ -81,12 +81,14 @@ Public Class frmLocalMerchants
     End Sub
 
     Public Sub SaveRowdata(ByVal rnPosition As Integer)
-        ' Returns 0 when no category row matches, and that 0 is then saved as cCategoryID.
+        ' Returns 0 when no category row matches. Such a row is not saved: with category 0 it would
+        ' drop out of the grid.
         Dim nCategoryID As Integer = FindCategoryID()
         Dim sSQL As String = ""
+        If nCategoryID = 0 Then Return
 
-        ' Column 2 is cMerchantID; a new grid row has no ID yet, its value gives an empty string,
-        ' and the row is inserted rather than updated.
+        ' Column 2 is cMerchantID; a new grid row has no ID until its first save, its value gives
+        ' an empty string, and the row is inserted rather than updated.
         Dim sMerchantID As String = dgMerchantsName.Item(rnPosition, 2).ToString()
 
         If Not String.IsNullOrEmpty(sMerchantID) Then
@@ -107,7 +109,13 @@ Public Class frmLocalMerchants
                 & "', " & nCategoryID.ToString & ")"
         End If
 
-        BusinessLogic.RunSqlCommand(sSQL, Application.ExecutablePath)
+        Try
+            BusinessLogic.RunSqlCommand(sSQL, Application.ExecutablePath)
+            ' A new row takes the ID that the insert gave it, so its later saves update it.
+            If String.IsNullOrEmpty(sMerchantID) Then dgMerchantsName.Item(rnPosition, 2) = BusinessLogic.IntegerFieldData("NewID", "SELECT MAX(cMerchantID) AS NewID FROM tblLocalMerchants", Application.ExecutablePath)
+        Catch
+            MessageBox.Show(Err.Description)
+        End Try
     End Sub
 
     Public Function FindCategoryID() As Integer
@@ -151,6 +159,8 @@ Public Class frmLocalMerchants
         Dim index As Integer = dgMerchantsName.CurrentRowIndex
         If Not String.IsNullOrEmpty(dgMerchantsName.Item(index, 1).ToString) Then
             Me.cboCategory.Text = dgMerchantsName.Item(index, 1)
+        Else
+            Me.cboCategory.Text = ""
         End If
     End Sub
 

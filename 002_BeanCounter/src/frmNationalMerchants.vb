@@ -135,8 +135,10 @@ Partial Public Class frmNationalMerchants
         Dim strSqlStatement As String ''Needed for SQL statement
         strSqlStatement = ""
         intCategoryID = FindCategoryID()
-        ' A row added in the grid holds DBNull in column 3, whose ToString is empty, so it is
-        ' inserted rather than updated.
+        ' A category name that matches no row gives 0, and such a row is not saved.
+        If intCategoryID = 0 Then Return
+        ' A row added in the grid holds DBNull in column 3 until its first save, whose ToString is
+        ' empty, so it is inserted rather than updated.
         If Not String.IsNullOrEmpty(dgKeyword.Item(rnPosition, 3).ToString) Then ''This is an existing record
             ' Single quotes are doubled for the SQL literal: O'Neil becomes 'O''Neil'.
             strSqlStatement = "UPDATE tblNationalMerchants SET cKeyword = '" + Convert.ToString(dgKeyword.Item(rnPosition, 0)).Replace("'", "''") + "', cCategoryID = " + intCategoryID.ToString + " WHERE cKeywordID = " + dgKeyword.Item(rnPosition, 3).ToString
@@ -144,7 +146,13 @@ Partial Public Class frmNationalMerchants
             strSqlStatement = "INSERT INTO tblNationalMerchants(cKeyword, cCategoryID) "
             strSqlStatement += "VALUES('" + Convert.ToString(dgKeyword.Item(rnPosition, 0)).Replace("'", "''") + "', " + intCategoryID.ToString + ")"
         End If
-        BusinessLogic.RunSqlCommand(strSqlStatement, Application.ExecutablePath) ''runs command
+        Try
+            BusinessLogic.RunSqlCommand(strSqlStatement, Application.ExecutablePath) ''runs command
+            ' A new row takes the id that the insert gave it, so its later saves update it.
+            If String.IsNullOrEmpty(dgKeyword.Item(rnPosition, 3).ToString) Then dgKeyword.Item(rnPosition, 3) = BusinessLogic.IntegerFieldData("NewID", "SELECT MAX(cKeywordID) AS NewID FROM tblNationalMerchants", Application.ExecutablePath)
+        Catch
+            MessageBox.Show(Err.Description)
+        End Try
     End Sub
 
     ''' <summary>
@@ -155,7 +163,8 @@ Partial Public Class frmNationalMerchants
         'make a new combobox on the fly
         cboCategory = New ComboBox()
         cboCategory.Cursor = Cursors.Arrow
-        ' DropDown lets the user type a name not in the list, and FindCategoryID then yields 0.
+        ' DropDown lets the user type a name not in the list; FindCategoryID then yields 0, and
+        ' SaveRowdata saves nothing.
         cboCategory.DropDownStyle = ComboBoxStyle.DropDown
         cboCategory.Dock = System.Windows.Forms.DockStyle.Fill
 
