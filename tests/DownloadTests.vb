@@ -35,6 +35,11 @@ Public Class DownloadTests
             Assert.Equal(2, Count("tblRegister WHERE cBankID = 1 AND cAccepted = 'No'"))
             Assert.Equal(2, Count("tblTransactions"))
         Next
+        ' A statement file that is not there is reported, not shown as completed.
+        Using Missing As New ProgramRun(Folder, "DownloadTransactions.exe gone.qfx")
+            Missing.Click("OK$", 5, 5)
+            Missing.WaitForWindow("Failed!$")
+        End Using
         Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 2345.67 AND cAccountName = 'Checking'"))
         Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 10 AND cAccountName = 'Other'"))
         Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'K1' AND cMerchant = 'SHELL OIL 123' AND cMemo = 'fuel' AND cAmount = -45.1 AND cTransactionType = 'DEBIT' AND cDate = '2026-12-10 00:00:00' AND cCategoryID = 1"))
@@ -77,6 +82,20 @@ Public Class DownloadTests
         Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'U2' AND cMerchant = '?' AND cCategoryID = 1"))
     End Sub
 
+    ' Fills in frmFormatTransactions for a new account and saves it with its OK button, whose window
+    ' it returns.
+    Private Shared Function FormatAccount(ByVal Download As ProgramRun) As String
+        Dim DialogOk As String = Download.Click("OK$", 10, 10)
+        Download.Click("OK$", 5, 5, DialogOk)
+        Download.Click("Which field contains", 15, 64)
+        Download.Click("Yes:$", 8, 8)
+        Download.Click("Yes:$", 150, 9)
+        ProgramRun.Xdotool("type --delay 20 ""pos """)
+        Download.Click("Please enter the website address", 100, 20)
+        ProgramRun.Xdotool("type --delay 20 ""www.bigbank.example""")
+        Return Download.Click("OK$", 10, 10)
+    End Function
+
     <Fact>
     Public Sub FormatsANewAccountAtAnotherBank()
         Dim Folder As String = NewDatabase()
@@ -86,19 +105,21 @@ Public Class DownloadTests
         Using Download As ProgramRun = ProgramRun.Download(Folder, File)
             Download.Answer("Create Account$", "card")
             Download.WaitForWindow("FormatTransactions$")
-            Dim DialogOk As String = Download.Click("OK$", 10, 10)
-            Download.Click("OK$", 5, 5, DialogOk)
-            Download.Click("Which field contains", 15, 64)
-            Download.Click("Yes:$", 8, 8)
-            Download.Click("Yes:$", 150, 9)
-            ProgramRun.Xdotool("type --delay 20 ""pos """)
-            Download.Click("Please enter the website address", 100, 20)
-            ProgramRun.Xdotool("type --delay 20 ""www.bigbank.example""")
-            Download.Click("OK$", 10, 10)
+            FormatAccount(Download)
             Download.WaitForWindow("Completed!$")
         End Using
         Assert.Equal(1, Count("tblAccounts WHERE cAccountName = 'card' AND cWebAddress = 'www.bigbank.example' AND cReverseMe = 'Yes' AND cRemoveText = 'pos ' AND cBankName = 'Big Bank'"))
         Assert.Equal(1, Count("tblRegister WHERE cTransactionID = 'B1' AND cMerchant = 'corner store' AND cMemo = '' AND cBankID = 1"))
+
+        ' When the second pass cannot read the statement any more, the import is reported as failed.
+        Using Download As ProgramRun = ProgramRun.Download(Folder, Statement("Big Bank", "4112", Item("DEBIT", "20261211", "-8.00", "B2", "pos 1", "pos cafe")))
+            Download.Answer("Create Account$", "card two")
+            Download.WaitForWindow("FormatTransactions$")
+            IO.File.Delete(Path.Combine(Folder, "statement.qfx"))
+            Download.Click("OK$", 5, 5, FormatAccount(Download))
+            Download.WaitForWindow("Failed!$")
+        End Using
+        Assert.Equal(0, Count("tblRegister WHERE cTransactionID = 'B2'"))
     End Sub
 
 End Class

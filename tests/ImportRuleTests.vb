@@ -42,7 +42,7 @@ Public Class ImportRuleTests
             RunSql("INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cBankFID, cAccountNumber) VALUES ('A', 1, '9', '100')", _
                    "INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cBankFID, cAccountNumber) VALUES ('B', 1, '9', '200')", _
                    "INSERT INTO tblAccounts (cAccountName, cOnlineBalance, cBankFID, cAccountNumber) VALUES ('C', 1, '8', '100')")
-            Download.UpdateBalance("<BALAMT>55.25<DTASOF>", New Dictionary(Of String, String) From {{"AccountNumber", "200"}, {"BankFID", "9"}})
+            InCulture("de-DE", Sub() Download.UpdateBalance("<BALAMT>55.25<DTASOF>", New Dictionary(Of String, String) From {{"AccountNumber", "200"}, {"BankFID", "9"}}))
             Assert.Equal(1, Count("tblAccounts WHERE cOnlineBalance = 55.25 AND cAccountName = 'B'"))
             Assert.Equal(2, Count("tblAccounts WHERE cOnlineBalance = 1"))
             Download.UpdateBalance("<BALAMT>7<DTASOF>", New Dictionary(Of String, String) From {{"AccountNumber", ""}, {"BankFID", "9"}})
@@ -71,7 +71,7 @@ Public Class ImportRuleTests
     <Fact>
     Public Sub SpecialsLookAtPurchasesUnderTen()
         Using Download As frmDownloadTransactions = NewImport()
-            Assert.Equal(0, Download.CheckSpecials(2, Transaction("SHELL", "-9.40")))
+            InCulture("de-DE", Sub() Assert.Equal(0, Download.CheckSpecials(2, Transaction("SHELL", "-9.40"))))
             Assert.Equal(2, Download.CheckSpecials(2, Transaction("SHELL", "-9.60")))
             Assert.Equal(2, Download.CheckSpecials(2, Transaction("SHELL", "-10.00")))
             Assert.Equal(4, Download.CheckSpecials(3, Transaction("CAFE", "-9.40")))

@@ -34,6 +34,7 @@ Public Class StatementTests
             Assert.Equal("-12.50", Download.ExtractData(BankStatement, "<TRNAMT>", 1))
             Assert.Equal("1234.56", Download.ExtractData(BankStatement, "<BALAMT>", 1))
             Assert.Equal(New Date(2026, 12, 3), Download.ExtractDate(BankStatement, "<DTPOSTED>", 1))
+            InCulture("en-GB", Sub() Assert.Equal(New Date(2026, 12, 3), Download.ExtractDate(BankStatement, "<DTPOSTED>", 1)))
             Dim Second As Integer = InStr(BankStatement, "T100")
             Assert.Equal("-40.00", Download.ExtractData(BankStatement, "<TRNAMT>", Second))
         End Using
@@ -77,6 +78,16 @@ Public Class StatementTests
             Dim Card As ArrayList = Download.LoadTransactionData(Download.LoadAccountInfo(CardStatement), Details("No", ""), CardStatement)
             Assert.Equal("COFFEE  CO", Card(0)("Merchant"))
             Assert.Equal("", Card(0)("Memo"))
+
+            ' A tag that a transaction lacks stays empty, even where a later one has it.
+            Dim Sparse As ArrayList = Download.LoadTransactionData(New Dictionary(Of String, String) From {{"BankName", "Credit Union"}, {"AccountType", "CHECKING"}}, Details("No", ""), _
+                "OFXHEADER:100" & vbCrLf & "DATA:OFXSGML" & vbCrLf & "<OFX><BANKTRANLIST><STMTTRN><TRNTYPE>DEBIT<DTPOSTED>20261203<TRNAMT>-5.00<FITID>N1</STMTTRN>" & vbCrLf & _
+                "<STMTTRN><TRNTYPE>DEBIT<DTPOSTED>20261204<TRNAMT>-6.00<FITID>N2<NAME>SHOP</STMTTRN></BANKTRANLIST></OFX>")
+            Assert.Equal(2, Sparse.Count)
+            Assert.Equal("", Sparse(0)("Merchant"))
+            Assert.Equal("", Sparse(0)("Memo"))
+            Assert.Equal("SHOP", Sparse(1)("Merchant"))
+            Assert.Equal("", Sparse(1)("Memo"))
         End Using
     End Sub
 

@@ -49,6 +49,17 @@ Friend Module TestSupport
         Loop
     End Sub
 
+    ' Runs an action as on a machine with another regional setting.
+    Friend Sub InCulture(ByVal Name As String, ByVal Action As Action)
+        Dim Before As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(Name)
+        Try
+            Action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Before
+        End Try
+    End Sub
+
     Friend Function Rows(ByVal Grid As DataGrid) As DataTable
         Return CType(Grid.DataSource, DataSet).Tables(Grid.DataMember)
     End Function

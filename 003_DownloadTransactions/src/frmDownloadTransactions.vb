@@ -259,7 +259,7 @@ Public Class frmDownloadTransactions
 
     Public Sub UpdateBalance(ByVal DownloadedData As String, ByVal dicAccountInfo As Dictionary(Of String, String))
         Dim SqlQuery As String
-        Dim dBalance As Decimal = ExtractData(DownloadedData, "<BALAMT>", 1)
+        Dim dBalance As Decimal = ParseNumber(ExtractData(DownloadedData, "<BALAMT>", 1))
         SqlQuery = "UPDATE tblAccounts SET cOnlineBalance = ?"
         SqlQuery &= " WHERE (cBankFID = ?)"
         ' Mirrors the lookup in LoadBankDetails. With no account number, every row with this FID
@@ -292,23 +292,25 @@ Public Class frmDownloadTransactions
 
         Do While CurrentPosition >= 0
             Transaction = New Dictionary(Of String, String)
-            ' Each field is searched forward from the current position. If a transaction lacks a
-            ' tag, the value comes from the next transaction that has it.
-            Transaction.Add("TransactionType", ExtractData(DownloadedData, "<TRNTYPE>", CurrentPosition))
-            Transaction.Add("Date", ExtractDate(DownloadedData, "<DTPOSTED>", CurrentPosition))
-            Transaction.Add("Amount", ExtractData(DownloadedData, "<TRNAMT>", CurrentPosition))
-            Transaction.Add("TransactionID", ExtractData(DownloadedData, "<FITID>", CurrentPosition))
-            Dim sMerchant As String = ExtractData(DownloadedData, "<NAME>", CurrentPosition)
+            ' Each field is searched forward from the current position, in the text up to this
+            ' transaction's closing tag, so a tag it lacks gives an empty value.
+            Dim TransactionEnd As Integer = InStr(CurrentPosition + 1, DownloadedData, "</STMTTRN>")
+            Dim Record As String = If(TransactionEnd = 0, DownloadedData, Mid(DownloadedData, 1, TransactionEnd))
+            Transaction.Add("TransactionType", ExtractData(Record, "<TRNTYPE>", CurrentPosition))
+            Transaction.Add("Date", ExtractDate(Record, "<DTPOSTED>", CurrentPosition))
+            Transaction.Add("Amount", ExtractData(Record, "<TRNAMT>", CurrentPosition))
+            Transaction.Add("TransactionID", ExtractData(Record, "<FITID>", CurrentPosition))
+            Dim sMerchant As String = ExtractData(Record, "<NAME>", CurrentPosition)
             ' The entity is dropped, not decoded: "A &amp; B" becomes "A  B".
             sMerchant = sMerchant.Replace("&amp;", "")
             Transaction.Add("Merchant", sMerchant)
 
-            Dim sMemo As String = ExtractData(DownloadedData, "<MEMO>", CurrentPosition)
+            Dim sMemo As String = ExtractData(Record, "<MEMO>", CurrentPosition)
             sMemo = sMemo.Replace("&amp;", "")
             Transaction.Add("Memo", sMemo)
-            ' Moves past this transaction's NAME, then to the next TRNTYPE. No further TRNTYPE
+            ' Moves past this transaction's TRNTYPE, then to the next TRNTYPE. No further TRNTYPE
             ' yields -1 and ends the loop.
-            CurrentPosition = InStr(CurrentPosition, DownloadedData, "<NAME>")
+            CurrentPosition = CurrentPosition + Len("<TRNTYPE>")
             CurrentPosition = InStr(CurrentPosition, DownloadedData, "<TRNTYPE>") - 1
 
             ' Bank-specific rewrites depend only on the dictionary, so running them after the
@@ -337,6 +339,8 @@ Public Class frmDownloadTransactions
         Dim ExtractedText As String = ""
         Dim dataLength As Integer
         Dim namePosition As Integer = InStr(CurrentPosition, DownloadedData, FieldName)
+        ' A tag that is not there gives an empty value.
+        If namePosition = 0 Then Return ""
 
         ' dataLength is the absolute position just before the next "<". With the tag at 10 and
         ' length 8, the value starts at 18. A "<" found 7 characters into the rest gives 16, and
@@ -363,8 +367,8 @@ Public Class frmDownloadTransactions
     End Function
 
     ''' <summary>
-    ''' Reads the leading YYYYMMDD and rebuilds it as "MM/DD/YYYY", ignoring any time part. CDate
-    ''' then follows the current culture's date order.
+    ''' Reads the leading YYYYMMDD and rebuilds it as "MM/DD/YYYY", ignoring any time part. It is
+    ''' read in that order whatever the current culture.
     ''' </summary>
     Public Function ExtractDate(ByVal DownloadedData As String, ByVal FieldName As String, ByVal CurrentPosition As Integer) As Date
         Dim ExtractedText As String
@@ -377,7 +381,7 @@ Public Class frmDownloadTransactions
         dataLength = InStr(Mid(DownloadedData, namePosition + Len(FieldName)), "<") + namePosition - 1
         tmpString = namePosition + Len(FieldName)
         ExtractedText = Mid(DownloadedData, tmpString + 4, 2) & "/" & Mid(DownloadedData, tmpString + 6, 2) & "/" & Mid(DownloadedData, tmpString, 4)
-        ReturnDate = CDate(ExtractedText)
+        ReturnDate = Date.ParseExact(ExtractedText, "MM/dd/yyyy", CultureInfo.InvariantCulture)
 
         DownloadedData = Mid(DownloadedData, dataLength)
         Return ReturnDate
@@ -658,7 +662,7 @@ Public Class frmDownloadTransactions
         If CategoryName <> "" Then
             ' Converting the amount text to Integer rounds to even: "-12.50" gives -12 and "-9.60"
             ' gives -10. So -9.60 does not count as under 10, while -9.40 does.
-            Dim Amount As Integer = Transaction("Amount")
+            Dim Amount As Integer = ParseNumber(Transaction("Amount"))
             'check the Auto Fuel category.
             If InStr(CategoryName, "Auto: Fuel") <> 0 Then
                 If Amount > -10 Then
@@ -746,7 +750,12 @@ Public Class frmDownloadTransactions
         StartDownload()
     End Sub
     Private Sub bgwDownload_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwLoadWebFile.RunWorkerCompleted
-        If NewAccount Then
+        If e.Error IsNot Nothing Then
+            ' The import stopped with an error: the bar stops short of full and the error is shown.
+            tmrProgressBar.Enabled = False
+            Me.Text = "Failed!"
+            MessageBox.Show(e.Error.Message, Me.Text)
+        ElseIf NewAccount Then
             Dim nameEverything As String = ""
             Dim moreInfo As New Dictionary(Of String, String)
             Dim accountInfo As New Dictionary(Of String, String)
@@ -815,8 +824,14 @@ Public Class frmDownloadTransactions
         End If
     End Sub
     Private Sub bgwTryAgain_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwTryAgain.RunWorkerCompleted
-        Me.Text = "Completed!"
-        pbDownload.Value = 100
+        If e.Error IsNot Nothing Then
+            tmrProgressBar.Enabled = False
+            Me.Text = "Failed!"
+            MessageBox.Show(e.Error.Message, Me.Text)
+        Else
+            Me.Text = "Completed!"
+            pbDownload.Value = 100
+        End If
     End Sub
 
     Private Sub bgwTryAgain_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgwTryAgain.ProgressChanged
