@@ -61,11 +61,18 @@ Friend Class ProgramRun
         Throw New TimeoutException(Name)
     End Function
 
+    ' A window that has only just appeared can miss the keys, so they are sent again, over a
+    ' cleared box, while it stays open.
     Public Sub Answer(ByVal Title As String, ByVal Text As String)
         Dim Window As String = WaitForWindow(Title)
-        Xdotool("windowfocus --sync " & Window)
-        Xdotool("type --delay 20 """ & Text & """")
-        Xdotool("key Return")
+        For Attempt As Integer = 1 To 3
+            Xdotool("windowfocus --sync " & Window)
+            Xdotool("key --repeat 40 BackSpace")
+            Xdotool("type --delay 20 """ & Text & """")
+            Xdotool("key Return")
+            Threading.Thread.Sleep(1000)
+            If Not Xdotool("search --name ""^" & Title & """").Split(CChar(vbLf)).Contains(Window) Then Exit For
+        Next
     End Sub
 
     ''' <summary>Clicks at a point relative to a control's window; what is typed next goes to the control under it.</summary>

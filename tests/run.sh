@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds everything and runs the tests under Xvfb (see README.md).
-set -eu
+set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build BeanCounter.slnx -nologo -v quiet
 cd tests/bin
