@@ -47,7 +47,7 @@ Public Class AccountTests
             Assert.Equal("Checking", Window.txtAccountName.Text)
 
             ' A save that cannot reach the database tells the user.
-            UseConnectionString("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Path.GetTempPath, "BeanCounterTests", "gone", "BeanCounter.mdb") & ";")
+            UseDatabaseIn(Path.Combine(Path.GetTempPath, "BeanCounterTests", "gone"))
             Using User As New ProgramRun
                 Dim Answer As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() User.Click("OK$", 5, 5))
                 Window.btnSave.PerformClick()

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports BeanCounter
 
 Public Class MainWindowTests
@@ -38,7 +37,7 @@ Public Class MainWindowTests
             Assert.Equal("$0.00", Main.lblNetworth.Text)
 
             ' A click on a grid with no accounts opens nothing.
-            GetType(Windows.Forms.Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.dgCashAccounts, {EventArgs.Empty})
+            ClickOn(Main.dgCashAccounts)
             Assert.Empty(Main.MdiChildren)
         End Using
     End Sub
@@ -47,7 +46,7 @@ Public Class MainWindowTests
     Public Sub OpensWithTheErrorWhenTheDatabaseCannotBeRead()
         Dim Folder As String = NewDatabase()
         RecordTrialStart(Folder, Today)
-        UseConnectionString("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Folder, "gone", "BeanCounter.mdb") & ";")
+        UseDatabaseIn(Path.Combine(Folder, "gone"))
         Using Main As New frmMain, User As New ProgramRun
             Dim Answers As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub()
                                                                                Dim First As String = User.Click("OK$", 5, 5)

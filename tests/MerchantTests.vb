@@ -8,16 +8,17 @@ Imports BeanCounter
 ''' </summary>
 Public Class MerchantTests
 
+    ' The category combo that a merchant window places in its grid.
+    Private Shared Function CategoryCombo(ByVal Window As Form) As ComboBox
+        Return CType(Window.GetType.GetProperty("cboCategory", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Window, Nothing), ComboBox)
+    End Function
+
     ' Picks an item as Mono's drop-down list does for a user: the index, then the commit.
     Private Shared Sub Pick(ByVal Window As Form, ByVal Category As String)
-        Dim Combo As ComboBox = CType(Window.GetType.GetProperty("cboCategory", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Window, Nothing), ComboBox)
+        Dim Combo As ComboBox = CategoryCombo(Window)
         Combo.SelectedIndex = Combo.Items.IndexOf(Category)
         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Combo, {EventArgs.Empty})
         Application.DoEvents()
-    End Sub
-
-    Private Shared Sub ClickGrid(ByVal Grid As DataGrid)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Grid, {EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -34,7 +35,7 @@ Public Class MerchantTests
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL' AND cCategoryID = 5"))
 
             National.dgKeyword.Item(1, 0) = "SHELL O'HARE"
-            ClickGrid(National.dgKeyword)
+            ClickOn(National.dgKeyword)
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL O''HARE' AND cCategoryID = 5"))
             Assert.Equal(2, Count("tblNationalMerchants"))
         End Using
@@ -50,11 +51,11 @@ Public Class MerchantTests
             Rows(National.dgKeyword).Rows.Add("", "COSTCO")
             National.dgKeyword.CurrentCell = New DataGridCell(1, 1)
             ' A category name that no row has saves nothing.
-            CType(GetType(frmNationalMerchants).GetProperty("cboCategory", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(National, Nothing), ComboBox).Text = "Hobbies"
-            ClickGrid(National.dgKeyword)
+            CategoryCombo(National).Text = "Hobbies"
+            ClickOn(National.dgKeyword)
             Assert.Equal(1, Count("tblNationalMerchants"))
             Pick(National, "Household")
-            ClickGrid(National.dgKeyword)
+            ClickOn(National.dgKeyword)
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'COSTCO' AND cCategoryID = 6"))
             Assert.Equal(1, Count("tblNationalMerchants WHERE cKeyword = 'SHELL' AND cCategoryID = 2"))
             Assert.Equal(2, Count("tblNationalMerchants"))
@@ -66,10 +67,10 @@ Public Class MerchantTests
             ' A new row is saved only once it has a category, then only updated.
             Rows(Local.dgMerchantsName).Rows.Add("MOM'S CAFE")
             Local.dgMerchantsName.CurrentCell = New DataGridCell(1, 1)
-            ClickGrid(Local.dgMerchantsName)
+            ClickOn(Local.dgMerchantsName)
             Assert.Equal(1, Count("tblLocalMerchants"))
             Pick(Local, "Food: Eating Out")
-            ClickGrid(Local.dgMerchantsName)
+            ClickOn(Local.dgMerchantsName)
             Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'MOM''S CAFE' AND cCategoryID = 3"))
             Assert.Equal(2, Count("tblLocalMerchants"))
         End Using
@@ -91,7 +92,7 @@ Public Class MerchantTests
 
             Local.dgMerchantsName.Item(0, 0) = "CORNER GROCER"
             Local.dgMerchantsName.CurrentCell = New DataGridCell(0, 0)
-            ClickGrid(Local.dgMerchantsName)
+            ClickOn(Local.dgMerchantsName)
             Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'CORNER GROCER' AND cCategoryID = 5"))
             Assert.Equal(1, Count("tblLocalMerchants WHERE cMerchantName = 'JOE''S DINER' AND cCategoryID = 8"))
         End Using

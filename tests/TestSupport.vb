@@ -14,9 +14,13 @@ Friend Module TestSupport
         Dim Folder As String = Path.Combine(Path.GetTempPath, "BeanCounterTests", Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Folder)
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Folder)
-        UseConnectionString("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Folder, "BeanCounter.mdb") & ";")
+        UseDatabaseIn(Folder)
         Return Folder
     End Function
+
+    Friend Sub UseDatabaseIn(ByVal Folder As String)
+        UseConnectionString("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(Folder, "BeanCounter.mdb") & ";")
+    End Sub
 
     ' The runner's configuration is read-only once loaded; its flag is cleared to swap the string.
     Friend Sub UseConnectionString(ByVal ConnectionString As String)
@@ -58,6 +62,11 @@ Friend Module TestSupport
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = Before
         End Try
+    End Sub
+
+    ' Clicks a control as the user's click raises its Click event.
+    Friend Sub ClickOn(ByVal Target As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {EventArgs.Empty})
     End Sub
 
     Friend Function Rows(ByVal Grid As DataGrid) As DataTable
