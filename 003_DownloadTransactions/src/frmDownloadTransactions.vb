@@ -751,10 +751,7 @@ Public Class frmDownloadTransactions
     End Sub
     Private Sub bgwDownload_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwLoadWebFile.RunWorkerCompleted
         If e.Error IsNot Nothing Then
-            ' The import stopped with an error: the bar stops short of full and the error is shown.
-            tmrProgressBar.Enabled = False
-            Me.Text = "Failed!"
-            MessageBox.Show(e.Error.Message, Me.Text)
+            ShowFailure(e.Error)
         ElseIf NewAccount Then
             Dim nameEverything As String = ""
             Dim moreInfo As New Dictionary(Of String, String)
@@ -825,13 +822,20 @@ Public Class frmDownloadTransactions
     End Sub
     Private Sub bgwTryAgain_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwTryAgain.RunWorkerCompleted
         If e.Error IsNot Nothing Then
-            tmrProgressBar.Enabled = False
-            Me.Text = "Failed!"
-            MessageBox.Show(e.Error.Message, Me.Text)
+            ShowFailure(e.Error)
         Else
             Me.Text = "Completed!"
             pbDownload.Value = 100
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Either worker stopped with an error: the bar stops short of full and the error is shown.
+    ''' </summary>
+    Private Sub ShowFailure(ByVal ImportError As Exception)
+        tmrProgressBar.Enabled = False
+        Me.Text = "Failed!"
+        MessageBox.Show(ImportError.Message, Me.Text)
     End Sub
 
     Private Sub bgwTryAgain_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgwTryAgain.ProgressChanged
