@@ -13,12 +13,11 @@ Partial Public Class frmNationalMerchants
     ''' </summary>
     Public myDataSetKeyword As New DataSet
     Private WithEvents cboCategory As ComboBox ''System.Windows.Forms.ComboBox
-    Private WithEvents datagridtextBox As DataGridTextBoxColumn ''System.Windows.Forms.DataGridTextBoxColumn
+    Private WithEvents dgtCategory As DataGridTextBoxColumn ''System.Windows.Forms.DataGridTextBoxColumn
     ''' <summary>
-    ''' Nonzero only between a user's committed pick and the save it triggers. It is assigned True,
-    ''' which stores -1.
+    ''' True only between a user's committed pick and the save it triggers.
     ''' </summary>
-    Private UpdateItem As Integer ''Variable that sets to 0 if combobox not been used            
+    Private UpdateItem As Boolean ''Variable that is False if combobox not been used            
 
     Public Sub New()
         MyBase.New()
@@ -44,7 +43,7 @@ Partial Public Class frmNationalMerchants
             ' cCategoryID, 3 cKeywordID, 4 cID.
             dgKeyword.Item(rnPosition, 1) = cboCategory.Text ''sets the selected value
             SaveRowdata(rnPosition) ''Saves record to the database
-            UpdateItem = 0 ''Set to 0 so not infinite loop
+            UpdateItem = False ''Set to False so not infinite loop
         End If
     End Sub
 
@@ -57,10 +56,9 @@ Partial Public Class frmNationalMerchants
 
     ''' <summary>
     ''' Shows the current row's category in the combo box. This does not save, because UpdateItem
-    ''' stays 0.
+    ''' stays False.
     ''' </summary>
     Private Sub dgKeyword_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgKeyword.CurrentCellChanged
-        Dim cellSelection As Integer = dgKeyword.CurrentCell.ColumnNumber
         Dim rowSelection As Integer = dgKeyword.CurrentCell.RowNumber
         If Not String.IsNullOrEmpty(dgKeyword.Item(rowSelection, 1).ToString) Then
             cboCategory.Text = dgKeyword.Item(rowSelection, 1) ''Only allow if the category cell has a value
@@ -85,12 +83,12 @@ Partial Public Class frmNationalMerchants
     Public Sub LoadGrid()
         ''Keyword Information
         Dim cnnAddData As New OleDbConnection(ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString)
-        Dim strSqpAmex As String ''Needed for query
-        strSqpAmex = "SELECT cCategoryName, cKeyword, cKeywordId, cID, cCategoryID from tblNationalMerchants, tblCategories WHERE tblNationalMerchants.cCategoryID = tblCategories.cID ORDER BY tblNationalMerchants.cKeyword"
+        Dim strSqlKeywords As String ''Needed for query
+        strSqlKeywords = "SELECT cCategoryName, cKeyword, cKeywordId, cID, cCategoryID from tblNationalMerchants, tblCategories WHERE tblNationalMerchants.cCategoryID = tblCategories.cID ORDER BY tblNationalMerchants.cKeyword"
         Using cnnAddData
-            Using CvoDataAdpt = New OleDbDataAdapter(strSqpAmex, cnnAddData)
+            Using KeywordAdapter = New OleDbDataAdapter(strSqlKeywords, cnnAddData)
                 dgKeyword.DataSource = myDataSetKeyword
-                CvoDataAdpt.Fill(myDataSetKeyword, "tblNationalMerchants, tblCategories")
+                KeywordAdapter.Fill(myDataSetKeyword, "tblNationalMerchants, tblCategories")
                 dgKeyword.DataMember = "tblNationalMerchants, tblCategories" ''Sets the tablename            
             End Using
         End Using
@@ -113,13 +111,13 @@ Partial Public Class frmNationalMerchants
             Else
                 strSqlCategories = "SELECT * from tblCategories WHERE cCategoryName = ?"
             End If
-            Using cmdPointAccess2 = New OleDbCommand(strSqlCategories, cnnConnectDB) ''gets the record with required text
+            Using cmdFindCategory = New OleDbCommand(strSqlCategories, cnnConnectDB) ''gets the record with required text
                 If cboCategory.Text <> "" Then
                     ' OleDb binds parameters by position to the ? placeholder, so the name given
                     ' here is not used for matching.
-                    cmdPointAccess2.Parameters.AddWithValue("@cCategoryName", cboCategory.Text)
+                    cmdFindCategory.Parameters.AddWithValue("@cCategoryName", cboCategory.Text)
                 End If
-                Using reader = cmdPointAccess2.ExecuteReader
+                Using reader = cmdFindCategory.ExecuteReader
                     If reader.Read Then
                         ' cID passes through its text form, so a non-numeric value throws here.
                         intCategoryID = CType(reader("cID").ToString, Integer)
@@ -171,23 +169,23 @@ Partial Public Class frmNationalMerchants
         'add combobox to bank of grids column combobox
         'grid(x) you can access by index, or by the table name
         'grid(0) is the first table in the tablestyles collection.
-        Using cnnUpload As New OleDbConnection(ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString) ''Finds the connection string
-            cnnUpload.Open()
+        Using cnnCategories As New OleDbConnection(ConfigurationManager.ConnectionStrings("BeanCounterDB").ConnectionString) ''Finds the connection string
+            cnnCategories.Open()
             Dim strSQL As String ''The string for the sql statement to get category records
             strSQL = "SELECT cCategoryName from tblCategories ORDER BY cCategoryName"
-            Using cmdCategory As New OleDbCommand(strSQL, cnnUpload)
+            Using cmdCategory As New OleDbCommand(strSQL, cnnCategories)
                 Using reader = cmdCategory.ExecuteReader
                     While reader.Read
-                        Dim strFinancial As String
-                        strFinancial = reader("cCategoryName").ToString ''Adds the category to the combobox
-                        cboCategory.Items.AddRange(New Object() {strFinancial})
+                        Dim strCategoryName As String
+                        strCategoryName = reader("cCategoryName").ToString ''Adds the category to the combobox
+                        cboCategory.Items.AddRange(New Object() {strCategoryName})
                     End While
                 End Using
             End Using
         End Using
         ' DirectCast throws if column 1 is changed to a style other than DataGridTextBoxColumn.
-        datagridtextBox = DirectCast(dgKeyword.TableStyles(0).GridColumnStyles(1), DataGridTextBoxColumn)
-        datagridtextBox.TextBox.Controls.Add(cboCategory)
+        dgtCategory = DirectCast(dgKeyword.TableStyles(0).GridColumnStyles(1), DataGridTextBoxColumn)
+        dgtCategory.TextBox.Controls.Add(cboCategory)
         cboCategory.BringToFront()
     End Sub
 
