@@ -16,7 +16,7 @@ Public Class frmDownloadTransactions
     ''' bgwDownload_RunWorkerCompleted only after that worker ends. The order is name, sample
     ''' transaction, account info, file text.
     ''' </summary>
-    Dim bgwListEverything As New ArrayList
+    Dim EverythingList As New ArrayList
     ''' <summary>
     ''' Set by the first pass when the account is unknown. It picks which worker reports progress
     ''' and which completion path runs.
@@ -373,14 +373,14 @@ Public Class frmDownloadTransactions
     Public Function ExtractDate(ByVal DownloadedData As String, ByVal FieldName As String, ByVal CurrentPosition As Integer) As Date
         Dim ExtractedText As String
         Dim namePosition As Integer
-        Dim tmpString As String
+        Dim valueStart As Integer
         Dim ReturnDate As Date
         Dim dataLength As Integer
 
         namePosition = InStr(CurrentPosition, DownloadedData, FieldName)
         dataLength = InStr(Mid(DownloadedData, namePosition + Len(FieldName)), "<") + namePosition - 1
-        tmpString = namePosition + Len(FieldName)
-        ExtractedText = Mid(DownloadedData, tmpString + 4, 2) & "/" & Mid(DownloadedData, tmpString + 6, 2) & "/" & Mid(DownloadedData, tmpString, 4)
+        valueStart = namePosition + Len(FieldName)
+        ExtractedText = Mid(DownloadedData, valueStart + 4, 2) & "/" & Mid(DownloadedData, valueStart + 6, 2) & "/" & Mid(DownloadedData, valueStart, 4)
         ReturnDate = Date.ParseExact(ExtractedText, "MM/dd/yyyy", CultureInfo.InvariantCulture)
 
         DownloadedData = Mid(DownloadedData, dataLength)
@@ -582,7 +582,7 @@ Public Class frmDownloadTransactions
     End Function
 
     ''' <summary>
-    ''' The completion handler reads bgwListEverything by position, so the order of these Adds must
+    ''' The completion handler reads EverythingList by position, so the order of these Adds must
     ''' not change. The returned dictionary is always empty.
     ''' </summary>
     Public Function BuildEverythingList(ByVal AccountInfo As Dictionary(Of String, String), ByVal AccountName As String, ByVal DownloadedData As String) As Dictionary(Of String, String)
@@ -590,10 +590,10 @@ Public Class frmDownloadTransactions
         Dim ReturnValue As New Dictionary(Of String, String)
 
         sampleTrans = GetSampleTransaction(DownloadedData)
-        bgwListEverything.Add(AccountName)
-        bgwListEverything.Add(sampleTrans)
-        bgwListEverything.Add(AccountInfo)
-        bgwListEverything.Add(DownloadedData)
+        EverythingList.Add(AccountName)
+        EverythingList.Add(sampleTrans)
+        EverythingList.Add(AccountInfo)
+        EverythingList.Add(DownloadedData)
 
         Return ReturnValue
     End Function
@@ -693,10 +693,8 @@ Public Class frmDownloadTransactions
             ' blanked.
             If Transaction("Merchant") = "CHECK" Then
                 Transaction("Merchant") = "?"
-                Dim sMemo As String = Transaction("Memo")
                 Transaction.Remove("Memo")
-                sMemo = ""
-                Transaction.Add("Memo", sMemo)
+                Transaction.Add("Memo", "")
 
             Else
                 Transaction = ReverseFields(BankDetails, Transaction)
@@ -753,16 +751,16 @@ Public Class frmDownloadTransactions
         If e.Error IsNot Nothing Then
             ShowFailure(e.Error)
         ElseIf NewAccount Then
-            Dim nameEverything As String = ""
-            Dim moreInfo As New Dictionary(Of String, String)
+            Dim accountName As String = ""
+            Dim sampleTransaction As New Dictionary(Of String, String)
             Dim accountInfo As New Dictionary(Of String, String)
             Dim counter As Integer
-            For Each Thing As Object In bgwListEverything
+            For Each Thing As Object In EverythingList
                 Select Case counter
                     Case 0
-                        nameEverything = Thing
+                        accountName = Thing
                     Case 1
-                        moreInfo = Thing
+                        sampleTransaction = Thing
                     Case 2
                         accountInfo = Thing
                 End Select
@@ -770,7 +768,7 @@ Public Class frmDownloadTransactions
             Next
             ' Index 1 holds the sample transaction, so it carries the Memo and Merchant keys from
             ' GetSampleTransaction.
-            Dim frmFormatTransactions As New frmFormatTransactions(ConnectionString, accountInfo, nameEverything, moreInfo("Memo"), moreInfo("Merchant"))
+            Dim frmFormatTransactions As New frmFormatTransactions(ConnectionString, accountInfo, accountName, sampleTransaction("Memo"), sampleTransaction("Merchant"))
             frmFormatTransactions.ShowDialog(Me)
             pbDownload.Value = 0
             ' Runs the whole import again after the dialog closes, with a fresh account lookup.
@@ -787,7 +785,7 @@ Public Class frmDownloadTransactions
     End Sub
     Private Sub tmrProgressBar_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrProgressBar.Tick
         If pbDownload.Value = 100 Then
-            tmrProgressBar.Enabled() = False
+            tmrProgressBar.Enabled = False
 
 
         Else
