@@ -31,7 +31,7 @@ Partial Class frmFormatTransactions
         Me.btnOk = New System.Windows.Forms.Button
         Me.grbRename = New System.Windows.Forms.GroupBox
         Me.txtRemove = New System.Windows.Forms.TextBox
-        Me.tbNo = New System.Windows.Forms.RadioButton
+        Me.rbNo = New System.Windows.Forms.RadioButton
         Me.rbYes = New System.Windows.Forms.RadioButton
         Me.Label2 = New System.Windows.Forms.Label
         Me.grbMerchant = New System.Windows.Forms.GroupBox
@@ -114,7 +114,7 @@ Partial Class frmFormatTransactions
         'grbRename
         '
         Me.grbRename.Controls.Add(Me.txtRemove)
-        Me.grbRename.Controls.Add(Me.tbNo)
+        Me.grbRename.Controls.Add(Me.rbNo)
         Me.grbRename.Controls.Add(Me.rbYes)
         Me.grbRename.Controls.Add(Me.Label2)
         Me.grbRename.Location = New System.Drawing.Point(10, 273)
@@ -131,15 +131,15 @@ Partial Class frmFormatTransactions
         Me.txtRemove.Size = New System.Drawing.Size(232, 20)
         Me.txtRemove.TabIndex = 3
         '
-        'tbNo
+        'rbNo
         '
-        Me.tbNo.Checked = True
-        Me.tbNo.Location = New System.Drawing.Point(21, 44)
-        Me.tbNo.Name = "tbNo"
-        Me.tbNo.Size = New System.Drawing.Size(48, 16)
-        Me.tbNo.TabIndex = 2
-        Me.tbNo.TabStop = True
-        Me.tbNo.Text = "No"
+        Me.rbNo.Checked = True
+        Me.rbNo.Location = New System.Drawing.Point(21, 44)
+        Me.rbNo.Name = "rbNo"
+        Me.rbNo.Size = New System.Drawing.Size(48, 16)
+        Me.rbNo.TabIndex = 2
+        Me.rbNo.TabStop = True
+        Me.rbNo.Text = "No"
         '
         'rbYes
         '
@@ -240,7 +240,7 @@ Partial Class frmFormatTransactions
     Friend WithEvents btnOk As System.Windows.Forms.Button
     Friend WithEvents grbRename As System.Windows.Forms.GroupBox
     Friend WithEvents txtRemove As System.Windows.Forms.TextBox
-    Friend WithEvents tbNo As System.Windows.Forms.RadioButton
+    Friend WithEvents rbNo As System.Windows.Forms.RadioButton
     Friend WithEvents rbYes As System.Windows.Forms.RadioButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents grbMerchant As System.Windows.Forms.GroupBox

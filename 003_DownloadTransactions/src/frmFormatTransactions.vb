@@ -78,9 +78,9 @@ Public Class frmFormatTransactions
         End If
     End Sub
 
-    Private Sub radNo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbNo.CheckedChanged
+    Private Sub radNo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbNo.CheckedChanged
         ' Choosing No clears the text so that cRemoveText is saved empty.
-        If tbNo.Checked Then
+        If rbNo.Checked Then
             txtRemove.Enabled = False
             txtRemove.Text = ""
         End If
