@@ -41,8 +41,7 @@ Public Class BusinessLogic
             ' Doubling quotes keeps a name like "Kid's" inside the literal.
             CommandString += " = '" & CategoryName.Replace("'", "''") & "'"
         End If
-        Dim CID As Integer = IntegerFieldData("cID", CommandString, FilePath)
-        Return CID
+        Return IntegerFieldData("cID", CommandString, FilePath)
     End Function
 
     Public Shared Function IntegerFieldData(ByVal FieldName As String, ByVal CommandString As String, ByVal FilePath As String) As Integer

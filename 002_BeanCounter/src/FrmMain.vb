@@ -1,6 +1,5 @@
 Imports System.Data
 Imports System.Data.OleDb
-Imports BeanCounter.BL
 Imports Microsoft.Win32
 Imports System.Net.NetworkInformation
 Imports System.Security
@@ -233,9 +232,9 @@ Public Class frmMain
 
     Private Sub mnuCatbyKeywords_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCatbyKeywords.Click
 
-        Dim LocalMerchants As New frmNationalMerchants
-        LocalMerchants.MdiParent = Me
-        LocalMerchants.Show()
+        Dim NationalMerchants As New frmNationalMerchants
+        NationalMerchants.MdiParent = Me
+        NationalMerchants.Show()
 
     End Sub
 

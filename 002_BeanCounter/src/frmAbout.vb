@@ -10,7 +10,6 @@ Public Class frmAbout
         Dim getInfo As New ManagementClass("Win32_NetworkAdapterConfiguration")
         Dim netInfo As ManagementObjectCollection = getInfo.GetInstances
         isFirst = True
-        Dim ver As System.Version
         Dim adapterInfo As ManagementBaseObject
         ' Go through all network adapters.
         For Each adapterInfo In netInfo
@@ -27,17 +26,14 @@ Public Class frmAbout
             End If
         Next
 
-        ver = New System.Version
-        Me.lblVersion.Text = Application.ProductVersion.ToString
+        Me.lblVersion.Text = Application.ProductVersion
 
     End Sub
 
     Private Sub lstAddresses_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstAddresses.SelectedIndexChanged
-        Dim isFirst As Boolean
         Dim index As Integer
         Dim getInfo As New ManagementClass("Win32_NetworkAdapterConfiguration")
         Dim netInfo As ManagementObjectCollection = getInfo.GetInstances
-        isFirst = True
         Dim adapterInfo As ManagementBaseObject
 
         ' Find the IP-enabled adapter at the selected position in the list.
